@@ -1,0 +1,59 @@
+Public Class Settings
+    Dim connPort As Byte
+    Dim pulsar As CPulsar2
+    Sub New(ByRef p_Pulsar As CPulsar2)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        pulsar = p_Pulsar
+    End Sub
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Dim slewChans(1), minPeriod As Byte
+        Dim dutyTrig(1), temp As Byte
+
+        ' Index 0 to 3 follows the item order Low to High. With no selection SelectedIndex is -1,
+        ' and converting that to Byte throws an OverflowException.
+        slewChans(0) = CType(SlewChan1.SelectedIndex(), Byte)
+        slewChans(1) = CType(SlewChan2.SelectedIndex(), Byte)
+
+        ' A checked box converts to Byte as 255, and an unchecked one as 0.
+        dutyTrig(0) = DiffTrig1Check.Checked
+        dutyTrig(1) = DiffTrig2Check.Checked
+
+        temp = Limit48VCheck.Checked
+        pulsar.SetSettings(slewChans, dutyTrig, temp, minPeriod)
+        MsgBox("Any changes require the controller power to be toggled OFF-ON to apply.")
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+    Sub New(ByVal cfgPort As Byte)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        connPort = cfgPort
+    End Sub
+
+    Private Sub Settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim slewChans(1), dutyTrig(1), temp, minPeriod As Byte
+        Dim err As Short
+
+        pulsar.GetSettings(slewChans, dutyTrig, temp, minPeriod)
+
+        If (err = 0) Then
+            ' A stored value above 3 makes SelectedIndex throw ArgumentOutOfRangeException.
+            SlewChan1.SelectedIndex() = slewChans(0)
+            SlewChan2.SelectedIndex() = slewChans(1)
+            ' Any nonzero byte converts to True.
+            DiffTrig1Check.Checked = dutyTrig(0)
+            DiffTrig2Check.Checked = dutyTrig(1)
+            Limit48VCheck.Checked = temp
+        End If
+
+    End Sub
+End Class
