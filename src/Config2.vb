@@ -32,7 +32,7 @@ Partial Public Class Config
     End Sub
 
     Private Sub Config_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
-        EnableControls(myPulsar.PulsarConnected())
+        EnableControls(myPulsar.PulsarConnected)
     End Sub
 
     Private Sub Config_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -119,7 +119,7 @@ Partial Public Class Config
     Sub HandleConnect()
         Dim pulsarSettings As PulsarAPI.API_CHAN_CONFIG_STRUCT_T
 
-        EnableControls(myPulsar.PulsarConnected())
+        EnableControls(myPulsar.PulsarConnected)
         myPulsar.GetSettings(pulsarSettings, 1)
         ChannelConfig1.SetSettings(pulsarSettings)
         ChannelConfig1.AdjustScales()
@@ -221,7 +221,7 @@ Partial Public Class Config
     End Sub
 
     Private Sub Config_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
-        EnableControls(myPulsar.PulsarConnected())
+        EnableControls(myPulsar.PulsarConnected)
     End Sub
 
     Public Function GetPulsar() As CPulsar2

@@ -127,6 +127,14 @@ Public Module PulsarAPI
         API_MODE_CONTINUOUS
     End Enum
 
+    Public Enum PULSAR_MODE_STRUCT_T
+        PULSE_MODE = API_MODE_E.API_MODE_PULSED
+        ''' <summary>
+        ''' The steady light at half current that CPulsar2.ProgramSetupMode programs.
+        ''' </summary>
+        SETUP_MODE = API_MODE_E.API_MODE_CONTINUOUS
+    End Enum
+
     Public Enum API_DIAG_E
         API_POWER_TEST
 

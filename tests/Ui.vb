@@ -1,0 +1,80 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the windows the way a user does: the test thread pumps their messages.
+''' </summary>
+Module Ui
+    ''' <summary>Processes window messages until done() holds; False after timeoutMs.</summary>
+    Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 10000) As Boolean
+        Dim watch = Diagnostics.Stopwatch.StartNew()
+        While Not done()
+            If watch.ElapsedMilliseconds > timeoutMs Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return True
+    End Function
+
+    ''' <summary>Lets the windows run for ms milliseconds.</summary>
+    Sub Pump(ByVal ms As Integer)
+        WaitFor(Function() False, ms)
+    End Sub
+
+    ''' <summary>
+    ''' Runs act on the next modal window that match accepts, once it is open; returns a counter of
+    ''' the windows acted on.
+    ''' </summary>
+    Function OnDialog(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form)) As Func(Of Integer)
+        Dim count As Integer
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.Modal AndAlso f.Visible AndAlso match(f) Then
+                                           timer.Stop()
+                                           count += 1
+                                           act(f)
+                                           Return
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Return Function() count
+    End Function
+
+    ''' <summary>Closes the next message box; the counter tells whether one showed.</summary>
+    Function CloseMessageBox() As Func(Of Integer)
+        Return OnDialog(Function(f) f.GetType().Name.Contains("MessageBox"), Sub(f) f.Close())
+    End Function
+
+    ''' <summary>The main window as My.Application starts it.</summary>
+    Function StartMain() As Pulsar320AppMain
+        Dim main As Pulsar320AppMain = New Pulsar320AppMain()
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>Sets a channel on the stand-in's device at port, opening it as the program would.</summary>
+    Sub SetDevice(ByVal port As Byte, ByVal chan As Byte, ByVal current As Single, ByVal width As Integer, Optional ByVal mode As Byte = 0)
+        If port < 4 Then PulsarAPI.api_init(port, "", "") Else PulsarAPI.api_connect(port, "", "127.0.0." & port)
+        Dim c As PulsarAPI.API_CHAN_CONFIG_STRUCT_T = DeviceConfig(port, chan)
+        c.current = current
+        c.width = width
+        c.mode = mode
+        Assert.Equal(0S, PulsarAPI.api_set_channel_config(port, chan, 3, c))
+    End Sub
+
+    Function DeviceConfig(ByVal port As Byte, ByVal chan As Byte, Optional ByVal type As Byte = 2) As PulsarAPI.API_CHAN_CONFIG_STRUCT_T
+        Dim c As PulsarAPI.API_CHAN_CONFIG_STRUCT_T
+        Assert.Equal(0S, PulsarAPI.api_get_channel_config(port, chan, type, c))
+        Return c
+    End Function
+
+    ''' <summary>Opens a Config window on port through launchConfig and waits until it is connected.</summary>
+    Function OpenConfig(ByVal main As Pulsar320AppMain, ByVal port As Byte) As Config
+        main.launchConfig(port, If(port < 4, "USB " & port, "127.0.0." & port))
+        Dim config As Config = CType(main.MdiChildren(main.MdiChildren.Length - 1), Config)
+        Assert.True(WaitFor(Function() config.GetPulsar().PulsarConnected AndAlso config.ChannelConfig1.Enabled))
+        Pump(500)
+        Return config
+    End Function
+End Module
