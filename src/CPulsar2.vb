@@ -357,7 +357,7 @@ Public Class CPulsar2
 
         Dim file As System.IO.FileStream
         file = System.IO.File.Open("Demo.bin", IO.FileMode.Open)
-
+        PulsarSettings = CType(binary.Deserialize(file), PulsarData)
         file.Close()
     End Sub
     Public Sub ProgramDevice(ByVal settings As PulsarAPI.API_CHAN_CONFIG_STRUCT_T, _
@@ -512,10 +512,10 @@ Public Class CPulsar2
 
     Public Function GetIPSettings(ByRef ipAddr As String, ByRef subnetAddr As String, ByRef gatewayAddr As String, _
                                   ByRef MACAddr As String) As Short
-        ipAddr = PulsarIPAddr
-        subnetAddr = PulsarSubnet
-        gatewayAddr = PulsarGateway
-        MACAddr = PulsarMAC
+        ipAddr = CTrim(PulsarIPAddr)
+        subnetAddr = CTrim(PulsarSubnet)
+        gatewayAddr = CTrim(PulsarGateway)
+        MACAddr = CTrim(PulsarMAC)
 
     End Function
 
@@ -574,9 +574,10 @@ Public Class CPulsar2
         Dim lRetVal As Short
         'Send register values to pulsar.
         SetBusy(True)
-        ' p_chan is 0-based here, unlike the other methods, because the device is sent p_chan + 1.
+        ' p_chan is 0-based here, unlike the other methods, so the device and the error are given
+        ' p_chan + 1.
         lRetVal = PulsarAPI.api_trigger(Port, CByte(p_chan + 1))
-        postError(p_chan, lRetVal)
+        postError(CByte(p_chan + 1), lRetVal)
         SetBusy(False)
     End Sub
     Public Sub GetSettings(ByRef slewRate() As Byte, ByRef diffTrigger() As Byte, _

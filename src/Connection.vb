@@ -116,10 +116,8 @@ Public Class Connection
         connectStr = name + ":::" + ip + ":::" + subnet + ":::" + gateway
 
         If isEdit Then
-            ' Insert runs first so the replacement takes the selected position; SelectedIndex is
-            ' read again for the removal.
-            ConnectName.Items.Insert(ConnectName.SelectedIndex, connectStr)
-            ConnectName.Items.RemoveAt(ConnectName.SelectedIndex)
+            ' The replacement takes the selected position.
+            ConnectName.Items(ConnectName.SelectedIndex) = connectStr
         Else
             ConnectName.Items.Add(connectStr)
         End If

@@ -118,6 +118,8 @@ Public Class CPulsar
                             ChannelConfigWriteSaveType = 1
                             ChannelConfigReadSaveType = 1
                         End If
+                        ' The parent shows the fresh status and saves its stored data.
+                        Parent.BeginInvoke(Parent.HandleConnectDelegate)
                     End If
                     Exit Select
             End Select
@@ -200,7 +202,7 @@ Public Class CPulsar
     ''' </summary>
     Public Function ProtectChannel(ByVal Channel As Byte, ByVal AdjustTiming As Boolean, ByRef flags As Byte) As Short
         If (AdjustTiming And ChannelConfig(Channel).mode <> 4) Then
-            Dim tmp_pw As Short
+            Dim tmp_pw As Integer
             tmp_pw = ChannelConfig(Channel).width
             ChannelConfig(Channel).width = 1
             ProtectChannel = ProtectChannelCurrent(Channel, flags)

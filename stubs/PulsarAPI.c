@@ -49,10 +49,7 @@ typedef struct {
 static device devices[NUM_PORTS];
 
 static void copy_out(char *buffer, const char *text, int size) {
-    if (buffer && size > 0) {
-        strncpy(buffer, text, size - 1);
-        buffer[size - 1] = 0;
-    }
+    if (buffer && size > 0) snprintf(buffer, size, "%s", text);
 }
 
 static int valid_address(const char *addr) {

@@ -46,6 +46,17 @@ Module Ui
         Return OnDialog(Function(f) f.GetType().Name.Contains("MessageBox"), Sub(f) f.Close())
     End Function
 
+    ''' <summary>Types text into box as a user does: the keys, then leaving the box.</summary>
+    Sub TypeInto(ByVal box As TextBox, ByVal text As String)
+        box.Text = text
+        Raise(box, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        Raise(box, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
+    Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
     ''' <summary>The main window as My.Application starts it.</summary>
     Function StartMain() As Pulsar320AppMain
         Dim main As Pulsar320AppMain = New Pulsar320AppMain()
