@@ -1,18 +1,4 @@
 Public Class ConfigurationTests
-    ''' <summary>Opens the single-panel window on a USB port from the main window's menu.</summary>
-    Private Shared Function OpenPanel(ByVal main As Pulsar320AppMain, ByVal port As Integer) As Configuration
-        OnDialog(Function(f) TypeOf f Is USBConnect,
-                 Sub(f)
-                     CType(f, USBConnect).PortSelectList.SelectedIndex = port
-                     CType(f, USBConnect).ConnectButton.PerformClick()
-                 End Sub)
-        main.SinglePanelMenu.PerformClick()
-        Dim panel = CType(main.MdiChildren.Last(), Configuration)
-        Assert.True(WaitFor(Function() panel.GroupBox_PULSE_PARAMETERS.Enabled))
-        Pump(1200)
-        Return panel
-    End Function
-
     <Fact>
     Public Sub ConnectsAndShowsTheDeviceStatus()
         Dim main = StartMain()

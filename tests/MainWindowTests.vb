@@ -21,12 +21,7 @@ Public Class MainWindowTests
         SetDevice(1, 2, 3.5, 2500)
         Dim main = StartMain()
         Try
-            Dim dialogs = OnDialog(Function(f) TypeOf f Is USBConnect,
-                                   Sub(f)
-                                       Dim usb = CType(f, USBConnect)
-                                       usb.PortSelectList.SelectedIndex = 1
-                                       usb.ConnectButton.PerformClick()
-                                   End Sub)
+            Dim dialogs = ChoosePort(1)
             main.USBMenu.PerformClick()
             Assert.Equal(1, dialogs())
             Dim config = CType(main.MdiChildren.Single(), Config)
@@ -99,15 +94,9 @@ Public Class MainWindowTests
     Public Sub SinglePanelItemOpensAConfigurationWindow()
         Dim main = StartMain()
         Try
-            OnDialog(Function(f) TypeOf f Is USBConnect,
-                     Sub(f)
-                         CType(f, USBConnect).PortSelectList.SelectedIndex = 2
-                         CType(f, USBConnect).ConnectButton.PerformClick()
-                     End Sub)
-            main.SinglePanelMenu.PerformClick()
-            Dim panel = CType(main.MdiChildren.Single(), Configuration)
+            Dim panel = OpenPanel(main, 2)
+            Assert.Same(panel, main.MdiChildren.Single())
             Assert.Equal(2, panel.GetPort())
-            Assert.True(WaitFor(Function() panel.Label_USB_CONNECTION.Text = "OK"))
         Finally
             main.Close()
         End Try

@@ -88,4 +88,23 @@ Module Ui
         Pump(500)
         Return config
     End Function
+
+    ''' <summary>Answers the next port dialog as a user does: picks port and clicks Connect.</summary>
+    Function ChoosePort(ByVal port As Integer) As Func(Of Integer)
+        Return OnDialog(Function(f) TypeOf f Is USBConnect,
+                        Sub(f)
+                            CType(f, USBConnect).PortSelectList.SelectedIndex = port
+                            CType(f, USBConnect).ConnectButton.PerformClick()
+                        End Sub)
+    End Function
+
+    ''' <summary>Opens the single-panel window on a USB port from the main window's menu.</summary>
+    Function OpenPanel(ByVal main As Pulsar320AppMain, ByVal port As Integer) As Configuration
+        ChoosePort(port)
+        main.SinglePanelMenu.PerformClick()
+        Dim panel = CType(main.MdiChildren.Last(), Configuration)
+        Assert.True(WaitFor(Function() panel.GroupBox_PULSE_PARAMETERS.Enabled))
+        Pump(1200)
+        Return panel
+    End Function
 End Module
