@@ -56,30 +56,34 @@ Public Class Pulsar320AppMain
     End Sub
 
     Private Sub QueryMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles QueryMenu.Click
-        If ActiveConfig() IsNot Nothing Then
-            Dim dialog As New Query(ActiveConfig().GetPulsar())
+        Dim config As Config = ActiveConfig()
+        If config IsNot Nothing Then
+            Dim dialog As New Query(config.GetPulsar())
             dialog.ShowDialog()
         End If
     End Sub
 
     Private Sub SettingsMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SettingsMenu.Click
-        If ActiveConfig() IsNot Nothing Then
-            Dim dialog As New Settings(ActiveConfig().GetPulsar())
+        Dim config As Config = ActiveConfig()
+        If config IsNot Nothing Then
+            Dim dialog As New Settings(config.GetPulsar())
             dialog.ShowDialog()
         End If
     End Sub
 
     Private Sub SaveMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveMenu.Click
-        Dim dialog As New SaveFileDialog()
-        If ActiveConfig() IsNot Nothing AndAlso dialog.ShowDialog() = DialogResult.OK Then
-            SaveSettingsFile(ActiveConfig(), dialog.FileName)
+        Dim config As Config = ActiveConfig()
+        If config IsNot Nothing Then
+            Dim dialog As New SaveFileDialog()
+            If dialog.ShowDialog() = DialogResult.OK Then SaveSettingsFile(config, dialog.FileName)
         End If
     End Sub
 
     Private Sub OpenMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMenu.Click
-        Dim dialog As New OpenFileDialog()
-        If ActiveConfig() IsNot Nothing AndAlso dialog.ShowDialog() = DialogResult.OK Then
-            OpenSettingsFile(ActiveConfig(), dialog.FileName)
+        Dim config As Config = ActiveConfig()
+        If config IsNot Nothing Then
+            Dim dialog As New OpenFileDialog()
+            If dialog.ShowDialog() = DialogResult.OK Then OpenSettingsFile(config, dialog.FileName)
         End If
     End Sub
 

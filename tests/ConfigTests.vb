@@ -102,9 +102,7 @@ Public Class ConfigTests
         Try
             Dim config = OpenConfig(main, 54)
             config.ChannelConfig2.TestTrigger.PerformClick()
-            Dim rotary As Short, dip, trigger, connect, supply, expansion As Byte
-            PulsarAPI.api_get_user_data(54, rotary, dip, trigger, connect, supply, expansion)
-            Assert.Equal(PulsarAPI.API_TRIG_IN2, trigger)
+            Assert.Equal(PulsarAPI.API_TRIG_IN2, DeviceTriggers(54))
         Finally
             main.Close()
         End Try

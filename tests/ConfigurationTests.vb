@@ -109,9 +109,7 @@ Public Class ConfigurationTests
             Dim panel = OpenPanel(main, 2)
             panel.RadioButton_SELECT_CHANNEL_0.PerformClick()
             panel.Button_TRIGGER_TEST.PerformClick()
-            Dim rotary As Short, dip, trigger, connect, supply, expansion As Byte
-            PulsarAPI.api_get_user_data(2, rotary, dip, trigger, connect, supply, expansion)
-            Assert.Equal(PulsarAPI.API_TRIG_IN1, trigger)
+            Assert.Equal(PulsarAPI.API_TRIG_IN1, DeviceTriggers(2))
         Finally
             main.Close()
         End Try

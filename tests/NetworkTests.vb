@@ -87,9 +87,7 @@ Public Class NetworkTests
             list.Connect.PerformClick()
             Dim config = CType(main.MdiChildren.Single(), Config)
             Assert.True(WaitFor(Function() config.GetPulsar().PulsarConnected))
-            Dim ip = LSet("", 20), subnet = LSet("", 20), gateway = LSet("", 20), mac = LSet("", 20)
-            Assert.Equal(0S, PulsarAPI.api_get_pulsar_ipaddr(26, ip, subnet, gateway, mac))
-            Assert.Equal("127.0.0.10", AIPulsarUtil.CTrim(ip))
+            Assert.StartsWith("127.0.0.10|", DeviceAddress(26))
         Finally
             main.Close()
         End Try
@@ -115,9 +113,7 @@ Public Class NetworkTests
                      End Sub)
             main.QueryMenu.PerformClick()
             Assert.Equal("FW 2.05|HW C|SN000140|127.0.0.40|255.255.255.0|0.0.0.0|00:50:C2:00:01:28", shown)
-            Dim ip = LSet("", 20), subnet = LSet("", 20), gateway = LSet("", 20), mac = LSet("", 20)
-            PulsarAPI.api_get_pulsar_ipaddr(40, ip, subnet, gateway, mac)
-            Assert.Equal("127.0.1.40|255.255.255.0|0.0.0.0", String.Join("|", AIPulsarUtil.CTrim(ip), AIPulsarUtil.CTrim(subnet), AIPulsarUtil.CTrim(gateway)))
+            Assert.Equal("127.0.1.40|255.255.255.0|0.0.0.0", DeviceAddress(40))
         Finally
             main.Close()
         End Try

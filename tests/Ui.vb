@@ -80,6 +80,20 @@ Module Ui
         Return c
     End Function
 
+    ''' <summary>The device's IP address, subnet and gateway, as the driver reports them.</summary>
+    Function DeviceAddress(ByVal port As Byte) As String
+        Dim ip = LSet("", 20), subnet = LSet("", 20), gateway = LSet("", 20), mac = LSet("", 20)
+        Assert.Equal(0S, PulsarAPI.api_get_pulsar_ipaddr(port, ip, subnet, gateway, mac))
+        Return String.Join("|", AIPulsarUtil.CTrim(ip), AIPulsarUtil.CTrim(subnet), AIPulsarUtil.CTrim(gateway))
+    End Function
+
+    ''' <summary>The trigger bits of the device's user data: the channels fired so far.</summary>
+    Function DeviceTriggers(ByVal port As Byte) As Byte
+        Dim rotary As Short, dip, trigger, connect, supply, expansion As Byte
+        Assert.Equal(0S, PulsarAPI.api_get_user_data(port, rotary, dip, trigger, connect, supply, expansion))
+        Return trigger
+    End Function
+
     ''' <summary>Opens a Config window on port through launchConfig and waits until it is connected.</summary>
     Function OpenConfig(ByVal main As Pulsar320AppMain, ByVal port As Byte) As Config
         main.launchConfig(port, If(port < 4, "USB " & port, "127.0.0." & port))
