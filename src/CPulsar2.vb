@@ -403,7 +403,7 @@ Public Class CPulsar2
                     fVal = fVal / 2.0F
 
                     ' Pulse width plus off time must be less then period
-                    If (settings.offtime + settings.width) < ((1.0D / maxFreq) * 1000000.0D) Then
+                    If (settings.offtime + settings.width) < ((1.0R / maxFreq) * 1000000.0R) Then
                         settings.current = settings.current - fVal
                     Else
                         settings.current = settings.current + fVal
@@ -423,7 +423,7 @@ Public Class CPulsar2
                     retCode = PulsarAPI.api_calc_max_freq(Port, p_chan, settings.width, settings.current, maxFreq)
 
                     ' Pulse width plus off time must be less then period
-                    If (settings.offtime + settings.width) < ((1.0D / maxFreq) * 1000000.0D) Then
+                    If (settings.offtime + settings.width) < ((1.0R / maxFreq) * 1000000.0R) Then
                         settings.width = CInt(settings.width + interval_width)
                     Else
                         settings.width = CInt(settings.width - interval_width)
@@ -539,6 +539,7 @@ Public Class CPulsar2
     Public Sub StopPulsar()
         ' The poll thread is ended with Thread.Abort.
         PollThread.Abort()
+        PulsarConnected = False
     End Sub
     Public Sub ProgramSetupMode(ByVal p_chan As Byte)
         Dim calc_current As Single
@@ -609,9 +610,9 @@ Public Class CPulsar2
         If p_ecode <> E_SUCCESS Then
             'Display an error message if there was a problem.
             PulsarAPI.api_get_error_name(p_ecode, errName, CShort(errName.Length))
-            errName = errName.Trim()
+            errName = CTrim(errName)
             PulsarAPI.api_get_error_text(p_ecode, errDesc, CShort(errDesc.Length))
-            errDesc = errDesc.Trim()
+            errDesc = CTrim(errDesc)
 
             ' Handlers run synchronously on the calling thread, which may be the UI thread. No
             ' event is raised for E_SUCCESS.

@@ -94,9 +94,9 @@ Partial Public Class Config
                 GetChanConfig(chan).Enabled = False
                 GetChanConfig(chan).BackColor = Drawing.Color.DarkGray
             Else
-                ' The device settings are reloaded only when a panel goes from disabled to
-                ' enabled. This keeps later edits from being overwritten on every check.
-                If GetChanConfig(chan).Enabled = False Then
+                ' The device settings are reloaded only when a panel greyed above gets its head
+                ' back. This keeps later edits from being overwritten on every check.
+                If GetChanConfig(chan).BackColor = Drawing.Color.DarkGray Then
                     GetChanConfig(chan).Enabled = True
                     GetChanConfig(chan).BackColor = Drawing.Color.FromKnownColor(Drawing.KnownColor.Control)
                     RefreshSettings(chan)

@@ -83,6 +83,8 @@ static device *open_device(unsigned char port) {
                 c->rising = 1;
                 c->current = 1.0f;
                 c->width = 1000;
+                c->offtime = 1000;
+                c->repeat_cnt = 1000;
             }
     }
     return dev;

@@ -65,6 +65,39 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub ProgramFinishesWhenTheDeviceAllowsNoFrequency()
+        Dim main = StartMain()
+        Try
+            Dim config = OpenConfig(main, 57)
+            config.ChannelConfig1.ModePulsed.Checked = True
+            TypeInto(config.ChannelConfig1.CurrentValue, "12")
+            TypeInto(config.ChannelConfig1.PWValue, "1000")
+            config.AdjustTiming.Checked = True
+            config.ProgramButton.PerformClick()
+            Assert.True(config.ProgramButton.Enabled)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditsOutliveAModalDialog()
+        Dim main = StartMain()
+        Try
+            Dim config = OpenConfig(main, 58)
+            TypeInto(config.ChannelConfig1.DelayValue, "7")
+            OnDialog(Function(f) TypeOf f Is Query, Sub(f)
+                                                        Pump(1000)
+                                                        f.Close()
+                                                    End Sub)
+            main.QueryMenu.PerformClick()
+            Assert.Equal("7", config.ChannelConfig1.DelayValue.Text)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RefreshReloadsThePanelsFromTheDevice()
         Dim main = StartMain()
         Try
@@ -116,7 +149,7 @@ Public Class ConfigTests
             Environment.SetEnvironmentVariable("PULSAR_STUB_HEADS", "1")
             config.ChannelConfig2.TestTrigger.PerformClick()
             Assert.Contains("E_NO_HEAD", config.ChannelConfig2.LightheadData.Text)
-            Assert.Contains("No light head is connected.", config.ChannelConfig2.LightheadData.Text)
+            Assert.Contains("No light head is connected.", config.ChannelConfig2.LightheadData.Text.Split(Chr(0))(0))
             Assert.DoesNotContain("E_NO_HEAD", config.ChannelConfig1.LightheadData.Text)
 
             Assert.True(WaitFor(Function() Not config.ChannelConfig2.Enabled))
@@ -137,6 +170,7 @@ Public Class ConfigTests
             Dim config = OpenConfig(main, 56)
             Dim pulsar = config.GetPulsar()
             Assert.True(main.QueryMenu.Enabled)
+            AddHandler config.FormClosed, Sub() Raise(config, "OnLostFocus", EventArgs.Empty)
             config.Close()
             Assert.False(main.QueryMenu.Enabled)
             Assert.False(main.SaveMenu.Enabled)
