@@ -389,14 +389,13 @@ Public Class Configuration
 
     Private Sub SetCurrentFromTextBox(ByVal control_index As Int16, ByVal channel_index As Byte, ByVal apply As Boolean)
         Dim Current As Single
-        Dim N As Short
+        Dim N As Integer
 
         ' Val reads the leading number and ignores the rest, always with "." as the decimal point.
         ' Text with no leading number gives 0.
         Current = Val(CurrentTextBoxes(control_index).Text)
 
-        ' Converting to Short rounds to the nearest hundredth. Text above 327.67 overflows Short
-        ' and throws OverflowException.
+        ' Converting to Integer rounds to the nearest hundredth.
         N = Current * 100 'convert to hundredth of Amps
         ' Values above the slider's range are cut to its maximum; for example, 30 on the 25 A
         ' scale becomes 25.00. Negative values pass through.
@@ -1241,9 +1240,9 @@ Public Class Configuration
             'Sets to display offline status
         Else
             ' First call after a connection: the parent is told, the device gets time to settle,
-            ' controls are reloaded from the hardware, and the scale settings are read back from
-            ' device memory. The Program highlight is cleared because the controls now match the
-            ' device.
+            ' the channel and scale settings are read back from device memory, and controls are
+            ' reloaded from the hardware for that channel. The Program highlight is cleared because
+            ' the controls now match the device.
             If (was_connected = False) Then
                 parentWindow.ChildConnected(True)
                 ' Give it three seconds to settle down if due to plug in of device and insertion into hub
@@ -1251,12 +1250,12 @@ Public Class Configuration
 
                 Pulsar.RefreshChannel(8)
 
-                'Retrieve the values set by hardware into the state machine.
-                SetPulseControlsFromPulsar()
-                SetModeControlsFromPulsar()
-
                 ' We retrieve the stored settings for the channel
                 RetrieveSettings()
+
+                'Retrieve the values set by hardware into the state machine, for the stored channel.
+                SetPulseControlsFromPulsar()
+                SetModeControlsFromPulsar()
                 LightUpProgramButton(False)
             End If
 
@@ -1505,6 +1504,13 @@ Public Class Configuration
     End Sub
 
     Private Sub RadioButton_ADJUST_TIMING_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton_ADJUST_TIMING.Click
+        NewSettings = True
+    End Sub
+
+    ''' <summary>
+    ''' Synchronize and Equalize are saved in bits 2 and 3 of byte 1.
+    ''' </summary>
+    Private Sub CheckBox_SYNCHRONIZE_EQUALIZE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_SYNCHRONIZE.Click, CheckBox_EQUALIZE.Click
         NewSettings = True
     End Sub
 

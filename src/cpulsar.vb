@@ -407,7 +407,7 @@ Public Class CPulsar
     End Function
 
     Public Sub GetConnectStatusText(ByRef cst As String)
-        cst = "DLL Version " + Str(DllVersionNumber / 256) + "." + Str(DllVersionNumber And 255) + Chr(13) + Chr(10)
+        cst = "DLL Version " + Str(DllVersionNumber \ 256) + "." + Str(DllVersionNumber And 255) + Chr(13) + Chr(10)
         If PulsarConnected = False Then
             cst = cst + "Controller Not Connected"
         Else

@@ -10,6 +10,7 @@ Public Class ConfigurationTests
             Assert.True(panel.LHConnectedGreen.Visible)
             Assert.Contains("FW: FW 2.05", panel.Label_STATUS.Text)
             Assert.Contains("HW: HW C", panel.Label_STATUS.Text)
+            Assert.Contains("DLL Version  1. 2", panel.Label_STATUS.Text)
             Assert.True(main.QueryMenu.Enabled)
         Finally
             main.Close()
@@ -26,7 +27,7 @@ Public Class ConfigurationTests
             panel.CheckBox_SYNCHRONIZE.Checked = False
             panel.TextBox_PW_0.Text = "2500"
             Raise(panel.TextBox_PW_0, "OnLeave", EventArgs.Empty)
-            panel.TextBox_CURRENT_0.Text = "30"
+            panel.TextBox_CURRENT_0.Text = "400"
             Raise(panel.TextBox_CURRENT_0, "OnLeave", EventArgs.Empty)
             Assert.Equal(Drawing.Color.Red.ToArgb(), panel.Label_PROGRAM_BG.BackColor.ToArgb())
             Assert.Equal(1000, DeviceConfig(3, 1).width)
@@ -80,20 +81,26 @@ Public Class ConfigurationTests
 
     <Fact>
     Public Sub ChannelAndScaleChoicesComeBackOnTheNextConnect()
+        SetDevice(1, 2, 4.5, 2000)
         Dim main = StartMain()
         Try
             Dim panel = OpenPanel(main, 1)
-            panel.CheckBox_SYNCHRONIZE.Checked = False
+            Raise(panel.CheckBox_SYNCHRONIZE, "OnClick", EventArgs.Empty)
+            Raise(panel.CheckBox_EQUALIZE, "OnClick", EventArgs.Empty)
+            Dim stored(15) As Byte
+            Assert.True(WaitFor(Function() PulsarAPI.api_get_stored_data(1, stored(0), 16) = 0 AndAlso (stored(1) And 12) = 8))
             panel.RadioButton_SELECT_CHANNEL_1.PerformClick()
             panel.DomainUpDown_PW_SCALE_0.SelectedIndex = 3
             panel.DomainUpDown_CURRENT_SCALE_0.SelectedIndex = 2
-            Dim stored(15) As Byte
-            Assert.True(WaitFor(Function() PulsarAPI.api_get_stored_data(1, stored(0), 16) = 0 AndAlso stored(0) = 3 AndAlso stored(4) = &H30))
+            Assert.True(WaitFor(Function() PulsarAPI.api_get_stored_data(1, stored(0), 16) = 0 AndAlso stored(0) = 3 AndAlso stored(4) = &H33))
             panel.Close()
 
             panel = OpenPanel(main, 1)
             Assert.True(panel.RadioButton_SELECT_CHANNEL_1.Checked)
             Assert.False(panel.CheckBox_SYNCHRONIZE.Checked)
+            Assert.True(panel.CheckBox_EQUALIZE.Checked)
+            Assert.Equal("4.50", panel.TextBox_CURRENT_0.Text)
+            Assert.Equal("2000", panel.TextBox_PW_0.Text)
             Assert.Equal(3, panel.DomainUpDown_PW_SCALE_0.SelectedIndex)
             Assert.Equal(2, panel.DomainUpDown_CURRENT_SCALE_0.SelectedIndex)
             Assert.Equal(" 10000", panel.Label_PW_LIMIT_0.Text)
