@@ -75,8 +75,9 @@ Public Class ConfigTests
             config.AdjustTiming.Checked = True
             config.ProgramButton.PerformClick()
             Assert.True(config.ProgramButton.Enabled)
-            Assert.Equal(12.0F, DeviceConfig(57, 1).current)
-            Assert.Equal(100000, DeviceConfig(57, 1).width)
+            Dim device = DeviceConfig(57, 1)
+            Assert.Equal(12.0F, device.current)
+            Assert.Equal(100000, device.width)
             Assert.DoesNotContain("E_PARAM", config.ChannelConfig1.LightheadData.Text)
         Finally
             main.Close()
