@@ -79,6 +79,8 @@ Public Class ConfigTests
             Assert.Equal(12.0F, device.current)
             Assert.Equal(100000, device.width)
             Assert.DoesNotContain("E_PARAM", config.ChannelConfig1.LightheadData.Text)
+            Assert.DoesNotContain("E_PARAM", config.ChannelConfig2.LightheadData.Text)
+            Assert.Equal(0, DeviceConfig(57, 2).width)
         Finally
             main.Close()
         End Try
