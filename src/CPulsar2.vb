@@ -375,7 +375,7 @@ Public Class CPulsar2
             retCode = PulsarAPI.api_calc_max_current(Port, p_chan, settings.width, calc_current)
 
             ' make sure output and current setting is in bounds
-            settings.current = CSng(Math.Min(Math.Round(calc_current - 0.005, 2), settings.current))
+            settings.current = CSng(Math.Min(Math.Round(CDec(calc_current) - 0.005D, 2, MidpointRounding.AwayFromZero), settings.current))
         Else
 
             retCode = PulsarAPI.api_calc_max_width(Port, p_chan, settings.current, calc_width)
@@ -412,33 +412,34 @@ Public Class CPulsar2
 
             Else
 
-                ' Bisection on width over 0..100000. It starts at 50000 with a step of 50000 that
-                ' halves on each pass, which takes 17 passes before the step drops to 0.5 or
-                ' below.
-                settings.width = 100000
+                ' Bisection on width below the limited width, as for the current above: it starts at
+                ' half the width with a step that halves before each pass.
                 interval_width = CSng(settings.width / 2.0D)
                 settings.width = CInt(settings.width / 2)
 
                 While interval_width > 0.5
                     retCode = PulsarAPI.api_calc_max_freq(Port, p_chan, settings.width, settings.current, maxFreq)
-
-                    ' Pulse width plus off time must be less then period
-                    If (settings.offtime + settings.width) < ((1.0R / maxFreq) * 1000000.0R) Then
-                        settings.width = CInt(settings.width + interval_width)
-                    Else
-                        settings.width = CInt(settings.width - interval_width)
-                    End If
                     interval_width = interval_width / 2
+
+                    ' Pulse width plus off time under the period of the max frequency: the width
+                    ' comes down.
+                    If (settings.offtime + settings.width) < ((1.0R / maxFreq) * 1000000.0R) Then
+                        settings.width = CInt(settings.width - interval_width)
+                    Else
+                        settings.width = CInt(settings.width + interval_width)
+                    End If
                 End While
 
             End If
 
         End If
         ' add one sig digit to single
+        ' Each is cut down to a hundredth or a whole unit. Decimal keeps a typed 2.35 exact, and
+        ' rounding the half away from zero keeps such an exact value from dropping a step.
 
-        settings.current = CSng(Math.Round(settings.current - 0.005, 2))
+        settings.current = CSng(Math.Round(CDec(settings.current) - 0.005D, 2, MidpointRounding.AwayFromZero))
 
-        settings.width = CInt(Math.Round((settings.width - 0.5), 0))
+        settings.width = CInt(Math.Round((settings.width - 0.5), 0, MidpointRounding.AwayFromZero))
 
         ' make sure updated values are within range
         If settings.current > 50.0 Then settings.current = 50.0

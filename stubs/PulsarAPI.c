@@ -203,7 +203,7 @@ short api_calc_max_width(unsigned char port, unsigned char ch, float current, in
 short api_calc_max_freq(unsigned char port, unsigned char ch, int width, float current, short *freq) {
     int err = check_channel(port, ch);
     if (err) return err;
-    if (current < 0 || current > MAX_CURRENT) return E_PARAM;
+    if (width < 0 || width > MAX_WIDTH || current < 0 || current > MAX_CURRENT) return E_PARAM;
     /* The head cools between pulses: the duty cycle may reach (CONTINUOUS_CURRENT / I)^2. */
     double duty = current > CONTINUOUS_CURRENT ? pow(CONTINUOUS_CURRENT / current, 2) : 1.0;
     double f = width > 0 ? duty * 1e6 / width : MAX_FREQ;

@@ -42,13 +42,17 @@ Public Class ConfigTests
             config.ChannelConfig2.ModeRepeat.Checked = True
             TypeInto(config.ChannelConfig1.CurrentValue, "40")
             TypeInto(config.ChannelConfig1.PWValue, "1000")
+            TypeInto(config.ChannelConfig2.CurrentValue, "2.35")
+            TypeInto(config.ChannelConfig2.PWValue, "1001")
             Assert.True(WaitFor(Function() config.ProgramLabel.BackColor = Drawing.Color.Red))
 
             config.AdjustCurrent.Checked = True
             config.ProgramButton.PerformClick()
             Dim device = DeviceConfig(51, 1)
             Assert.Equal(1000, device.width)
-            Assert.InRange(device.current, 19.9F, 20.0F)
+            Assert.Equal(20.0F, device.current)
+            Assert.Equal(1001, DeviceConfig(51, 2).width)
+            Assert.Equal(2.35F, DeviceConfig(51, 2).current)
             Assert.True(WaitFor(Function() config.ProgramLabel.BackColor <> Drawing.Color.Red))
             Assert.True(Panel(config, 1) = device)
 
@@ -57,15 +61,15 @@ Public Class ConfigTests
             config.AdjustTiming.Checked = True
             config.ProgramButton.PerformClick()
             device = DeviceConfig(51, 2)
-            Assert.InRange(device.current, 9.98F, 10.0F)
-            Assert.InRange(device.width, 3999, 4000)
+            Assert.Equal(10.0F, device.current)
+            Assert.Equal(4000, device.width)
         Finally
             main.Close()
         End Try
     End Sub
 
     <Fact>
-    Public Sub ProgramFinishesWhenTheDeviceAllowsNoFrequency()
+    Public Sub ProgramInPulsedModeShortensOnlyAPulseTooLongForTheCurrent()
         Dim main = StartMain()
         Try
             Dim config = OpenConfig(main, 57)
@@ -75,12 +79,13 @@ Public Class ConfigTests
             config.AdjustTiming.Checked = True
             config.ProgramButton.PerformClick()
             Assert.True(config.ProgramButton.Enabled)
+            ' At 12 A the stand-in's head allows a duty cycle of (2/12)^2: 28 us fits the 1000 us off time.
             Dim device = DeviceConfig(57, 1)
             Assert.Equal(12.0F, device.current)
-            Assert.Equal(100000, device.width)
+            Assert.Equal(28, device.width)
             Assert.DoesNotContain("E_PARAM", config.ChannelConfig1.LightheadData.Text)
             Assert.DoesNotContain("E_PARAM", config.ChannelConfig2.LightheadData.Text)
-            Assert.Equal(0, DeviceConfig(57, 2).width)
+            Assert.Equal(1000, DeviceConfig(57, 2).width)
         Finally
             main.Close()
         End Try
