@@ -50,7 +50,6 @@ Public Class ChannelConfig
 
     Private Sub Mode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModeRepeat.CheckedChanged, ModePulsed.CheckedChanged, ModeTimingBypass.CheckedChanged, ModeTest.CheckedChanged, ModeSetup.CheckedChanged
         If ModePulsed.Checked = True Then
-            ' Setup has no branch here, so checking it leaves Settings.mode at its previous value.
             Settings.mode = enmPULSAR_MODE.MODE_PULSED
         ElseIf ModeTimingBypass.Checked = True Then
             Settings.mode = enmPULSAR_MODE.MODE_TIMING_BYPASS
@@ -58,6 +57,8 @@ Public Class ChannelConfig
             Settings.mode = enmPULSAR_MODE.MODE_TEST
         ElseIf ModeRepeat.Checked = True Then
             Settings.mode = enmPULSAR_MODE.MODE_REPEAT
+        ElseIf ModeSetup.Checked = True Then
+            Settings.mode = PULSAR_MODE_STRUCT_T.SETUP_MODE
         End If
 
         ' On entering Repeat, the boxes are refilled from Settings. In every other mode they stay

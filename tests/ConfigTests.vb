@@ -134,6 +134,7 @@ Public Class ConfigTests
             Dim device = DeviceConfig(53, 2)
             Assert.Equal(CByte(PulsarAPI.API_MODE_E.API_MODE_CONTINUOUS), device.mode)
             Assert.Equal(CSng(Math.Round(maxCurrent / 2, 2)), device.current)
+            Assert.Equal(device.mode, Panel(config, 2).mode)
             Assert.Equal(0, DeviceConfig(53, 1).mode)
         Finally
             main.Close()
