@@ -241,9 +241,9 @@ Public Class Configuration
 
     Private Sub SafeSetTrackbar(ByRef t As TrackBar, ByVal value As Integer)
 
-        ' Caps only the upper end. A value below Minimum (0 for every slider here) still makes
-        ' TrackBar.Value throw ArgumentOutOfRangeException, so callers must not pass negatives.
+        ' Caps both ends, so a negative value typed in a text box parks the slider at Minimum (0).
         If (value > t.Maximum) Then value = t.Maximum
+        If (value < t.Minimum) Then value = t.Minimum
         t.Value = value
 
     End Sub
@@ -573,8 +573,8 @@ Public Class Configuration
         Dim Del As Int16
         Dim N As Int16
 
-        ' Int16 holds at most 32767, so larger text throws OverflowException on this assignment.
-        Del = Val(DelayTextBoxes(control_index).Text)
+        ' Int16 holds -32768 to 32767, so text beyond that range is cut to it.
+        Del = Math.Max(Math.Min(Val(DelayTextBoxes(control_index).Text), Int16.MaxValue), Int16.MinValue)
 
         N = Del
         SafeSetTrackbar(DelaySliders(control_index), N)

@@ -58,6 +58,16 @@ Public Class ConfigurationTests
             Assert.Contains("E_PARAM", panel.Label_ERROR_STATUS.Text)
             Assert.Contains("A value is out of range.", panel.Label_ERROR_STATUS.Text)
             Assert.Equal(4000, DeviceConfig(3, 1).width)
+
+            panel.TextBox_PW_0.Text = "-5"
+            Raise(panel.TextBox_PW_0, "OnLeave", EventArgs.Empty)
+            Assert.Equal("-5", panel.TextBox_PW_0.Text)
+            panel.TextBox_DELAY_0.Text = "-5"
+            Raise(panel.TextBox_DELAY_0, "OnLeave", EventArgs.Empty)
+            Assert.Equal("-5", panel.TextBox_DELAY_0.Text)
+            panel.TextBox_DELAY_0.Text = "40000"
+            Raise(panel.TextBox_DELAY_0, "OnLeave", EventArgs.Empty)
+            Assert.Equal("32767", panel.TextBox_DELAY_0.Text)
         Finally
             main.Close()
         End Try
