@@ -526,7 +526,7 @@ Public Class CPulsar2
         Dim lRetVal As Short = PulsarAPI.api_set_pulsar_ipaddr(Port, ipAddr, subnetAddr, gatewayAddr)
         postError(0, CShort(lRetVal))
         SetBusy(False)
-
+        Return lRetVal
     End Function
 
     Public Function GetLightheadStatus() As Short

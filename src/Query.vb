@@ -63,11 +63,14 @@ Public Class Query
     Public Sub addrChange(ByVal ip As String, ByVal subnet As String, ByVal gateway As String)
         Dim err As Int16
 
-        IPAddrLabel.Text = ip
-        SubnetLabel.Text = subnet
-        GatewayLabel.Text = gateway
-        ' Writes through the device object the constructor stored.
+        ' Writes through the device object the constructor stored; the labels change only when the
+        ' device takes the new addresses.
         err = pulsar.SetIPSettings(ip, subnet, gateway)
+        If err = 0 Then
+            IPAddrLabel.Text = ip
+            SubnetLabel.Text = subnet
+            GatewayLabel.Text = gateway
+        End If
 
     End Sub
 End Class

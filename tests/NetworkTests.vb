@@ -98,11 +98,18 @@ Public Class NetworkTests
         Dim main = StartMain()
         Try
             Dim config = OpenConfig(main, 40)
-            Dim shown As String = ""
+            Dim shown As String = "", refused As String = ""
             OnDialog(Function(f) TypeOf f Is Query,
                      Sub(f)
                          Dim query = CType(f, Query)
                          shown = String.Join("|", query.FWVerLabel.Text, query.HWVerLabel.Text, query.SerNumLabel.Text, query.IPAddrLabel.Text, query.SubnetLabel.Text, query.GatewayLabel.Text, query.MACAddrLabel.Text)
+                         OnDialog(Function(d) TypeOf d Is IPOnlyDialog,
+                                  Sub(d)
+                                      CType(d, IPOnlyDialog).IPAddrText.Text = "300.0.1.40"
+                                      CType(d, IPOnlyDialog).OK_Button.PerformClick()
+                                  End Sub)
+                         query.EditButton.PerformClick()
+                         refused = query.IPAddrLabel.Text
                          OnDialog(Function(d) TypeOf d Is IPOnlyDialog,
                                   Sub(d)
                                       CType(d, IPOnlyDialog).IPAddrText.Text = "127.0.1.40"
@@ -113,6 +120,7 @@ Public Class NetworkTests
                      End Sub)
             main.QueryMenu.PerformClick()
             Assert.Equal("FW 2.05|HW C|SN000140|127.0.0.40|255.255.255.0|0.0.0.0|00:50:C2:00:01:28", shown)
+            Assert.Equal("127.0.0.40", refused)
             Assert.Equal("127.0.1.40|255.255.255.0|0.0.0.0", DeviceAddress(40))
         Finally
             main.Close()
