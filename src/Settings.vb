@@ -13,8 +13,12 @@ Public Class Settings
         Dim slewChans(1), minPeriod As Byte
         Dim dutyTrig(1), temp As Byte
 
-        ' Index 0 to 3 follows the item order Low to High. With no selection SelectedIndex is -1,
-        ' and converting that to Byte throws an OverflowException.
+        ' Index 0 to 3 follows the item order Low to High. With no selection (text typed in a box)
+        ' SelectedIndex is -1, which is no slew rate, so nothing is written.
+        If SlewChan1.SelectedIndex < 0 Or SlewChan2.SelectedIndex < 0 Then
+            MsgBox("Select a slew rate for each channel.", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         slewChans(0) = CType(SlewChan1.SelectedIndex(), Byte)
         slewChans(1) = CType(SlewChan2.SelectedIndex(), Byte)
 

@@ -66,11 +66,17 @@ Public Class MainWindowTests
             Dim slew() As Byte = {2, 1}, diff() As Byte = {1, 0}
             PulsarAPI.api_set_configuration(31, slew(0), diff(0), 1, 0)
             Dim seen As String = ""
-            Dim boxes = CloseMessageBox()
+            Dim refusals As Func(Of Integer) = Nothing, boxes As Func(Of Integer) = Nothing
             OnDialog(Function(f) TypeOf f Is Settings,
                      Sub(f)
                          Dim dialog = CType(f, Settings)
                          seen = dialog.SlewChan1.SelectedIndex & dialog.SlewChan2.SelectedIndex & dialog.DiffTrig1Check.Checked & dialog.DiffTrig2Check.Checked & dialog.Limit48VCheck.Checked
+                         refusals = CloseMessageBox()
+                         ' Text typed in the box that is no item clears the selection.
+                         dialog.SlewChan2.SelectedIndex = -1
+                         dialog.SlewChan2.Text = "Fast"
+                         dialog.OK_Button.PerformClick()
+                         boxes = CloseMessageBox()
                          dialog.SlewChan2.SelectedIndex = 3
                          dialog.DiffTrig1Check.Checked = False
                          dialog.Limit48VCheck.Checked = False
@@ -79,6 +85,7 @@ Public Class MainWindowTests
                      End Sub)
             main.SettingsMenu.PerformClick()
             Assert.Equal("21TrueFalseTrue", seen)
+            Assert.Equal(1, refusals())
             Assert.Equal(1, boxes())
             Dim limit48v, disableProt As Byte
             PulsarAPI.api_get_configuration(31, slew(0), diff(0), limit48v, disableProt)
