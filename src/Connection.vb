@@ -27,9 +27,15 @@ Public Class Connection
         Dim theConnections As New ArrayList
         Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
 
-        Dim stream As IO.FileStream = New IO.FileStream(savefile, _
-            IO.FileMode.Create, IO.FileAccess.Write)
-
+        Dim stream As IO.FileStream
+        Try
+            stream = New IO.FileStream(savefile, _
+                IO.FileMode.Create, IO.FileAccess.Write)
+        Catch ex As Exception
+            ' A file that can't be written, locked or read-only, is reported and the list not saved.
+            MsgBox("The connection list could not be saved." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
+            Return
+        End Try
 
         For Each theconnect As String In ConnectName.Items
             theConnections.Add(theconnect)
@@ -60,7 +66,7 @@ Public Class Connection
             Catch
                 'this is run if there is an exception
             End Try
-            stream.Close()
+            If stream IsNot Nothing Then stream.Close()
         End If
     End Sub
 

@@ -44,6 +44,15 @@ Public Class NetworkTests
             list = OpenList(main)
             Assert.Equal(New Object() {"bench 2:::127.0.0.8:::255.0.0.0:::127.0.0.1", "line:::127.0.0.7:::255.0.0.0:::127.0.0.1"}, list.ConnectName.Items.Cast(Of Object)().ToArray())
             list.Close()
+
+            Using locked As New IO.FileStream("tcpdata.bin", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+                list = OpenList(main)
+                Assert.Empty(list.ConnectName.Items)
+                ' Closing and then disposing each try to save.
+                Dim boxes = {CloseMessageBox(), CloseMessageBox()}
+                list.Close()
+                Assert.Equal(2, boxes.Sum(Function(b) b()))
+            End Using
         Finally
             main.Close()
         End Try
