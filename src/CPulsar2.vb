@@ -58,13 +58,14 @@ Public Class CPulsar2
         PollThread = New Threading.Thread(AddressOf PulsarPollThread)
         ' A background thread does not keep the process alive when the forms close.
         PollThread.IsBackground = True
-        PollThread.Start()
         Port = CByte(p_Port)
         If p_Address.StartsWith("USB") Then
             p_Address = ""
         Else
             Address = p_Address
         End If
+        PollThread.Start()
+        Return True
     End Function
     ''' <summary>
     ''' Runs for the life of the process. EvThreadRel is set for the whole of a poll pass and
@@ -123,6 +124,7 @@ Public Class CPulsar2
 
 
             If Not (lRetVal = E_SUCCESS) Then
+                rgch_FWVersionStr = LSet(rgch_FWVersionStr, 256)
                 PulsarAPI.api_get_error_text(lRetVal, rgch_FWVersionStr, 256)
             End If
 
@@ -177,7 +179,7 @@ Public Class CPulsar2
                     retries_version += 1
                 Else
                     retries_version = 0
-                    If (UserData.Supply And 1) <> 0 Then
+                    If (UserData.Supply And 1) = 0 Then
                         PulsarSettings.Settings(0).current = 0
                         PulsarSettings.Settings(1).current = 0
                     End If
@@ -570,7 +572,11 @@ Public Class CPulsar2
 
     Public Sub GetMaxFreq(ByVal p_chan As Byte, ByVal p_width As Integer, ByVal p_current As Single, ByRef p_maxFreq As Short)
         Dim lRetVal As Short
+        SetBusy(True)
         lRetVal = PulsarAPI.api_calc_max_freq(Port, p_chan, p_width, p_current, p_maxFreq)
+        SetBusy(False)
+        'if error set frequency to 0
+        If lRetVal <> E_SUCCESS Then p_maxFreq = 0
     End Sub
     Public Sub Trigger(ByVal p_chan As Byte, ByVal p_trigger As Byte)
         Dim lRetVal As Short

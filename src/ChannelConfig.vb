@@ -375,6 +375,8 @@ Public Class ChannelConfig
             val = CType(sender, TextBox).Text
         Catch ex As InvalidCastException
             val = 0
+        Catch ex As OverflowException
+            val = Integer.MaxValue
         End Try
         ' Writing the parsed number back normalises the text, so "007" becomes "7" and an empty
         ' box becomes "0".
@@ -406,6 +408,8 @@ Public Class ChannelConfig
             val = CType(sender, TextBox).Text
         Catch ex As InvalidCastException
             val = 0
+        Catch ex As OverflowException
+            val = Integer.MaxValue
         End Try
 
         CType(sender, TextBox).Text = val

@@ -100,6 +100,7 @@ Partial Public Class Config
                     GetChanConfig(chan).Enabled = True
                     GetChanConfig(chan).BackColor = Drawing.Color.FromKnownColor(Drawing.KnownColor.Control)
                     RefreshSettings(chan)
+                    GetChanConfig(chan).GetSettings(dialogSettings(chan - 1))
                 End If
                 ' Only channels with a connected head are compared. A difference on a disconnected
                 ' output never turns the label red.

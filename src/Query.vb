@@ -58,6 +58,7 @@ Public Class Query
         ' set through addrChange.
         ipDialog = New IPOnlyDialog(Me, IPAddrLabel.Text, SubnetLabel.Text, GatewayLabel.Text)
         ipDialog.ShowDialog()
+        ipDialog.Dispose()
     End Sub
 
     Public Sub addrChange(ByVal ip As String, ByVal subnet As String, ByVal gateway As String)

@@ -60,7 +60,7 @@ Public Class CPulsar
     ''' </summary>
     Public Function Connect(ByVal Parent As Object) As Boolean
         Static connect_state As Byte = 0
-        Static counter As Byte = 0
+        Static counter As Integer = 0
         Dim errors As Short
         Dim error_text As String = ""
         Dim fw As String = ""
@@ -72,6 +72,7 @@ Public Class CPulsar
             errors = PulsarAPI.api_init(Port, TKCMDSET_H8_PRODUCT_NAME, "")
 
             If errors <> 0 Then
+                error_text = LSet(error_text, 256)
                 PulsarAPI.api_get_error_text(errors, error_text, 256)
                 PulsarConnected = False 'not connected
             Else
@@ -417,7 +418,7 @@ Public Class CPulsar
     End Sub
     ''' <summary>
     ''' On success err_str is "Ok". Otherwise it holds the code, the error name and the error text
-    ''' from the API, each on its own line.
+    ''' from the API, each on its own line, and the result is True.
     ''' </summary>
     Public Function ShowError(ByVal e_code As Short, ByRef err_str As String) As Boolean
         Dim e_name As String = ""
@@ -436,6 +437,7 @@ Public Class CPulsar
             err_str = err_str + e_name
             err_str = err_str + Chr(10) + Chr(13)
             err_str = err_str + e_text
+            ShowError = True
         End If
     End Function
 
