@@ -92,25 +92,25 @@ Public Class CPulsar2
     Public Function PollData() As Boolean
         Dim lRetVal As Short
         Dim calc_current As Single
-        Dim Front_panel As Byte
-        Dim Back_panel As Byte
-        Dim rgch_FWVersionStr As String = ""
+        Dim sig_model As Byte
+        Dim sig1_id As Byte
+        Dim rgch_ErrorText As String = ""
         Dim rgch_SerialNumStr As String = ""
         Dim rgch_Version1 As String = ""
         Dim rgch_Version2 As String = ""
 
-        ' Static locals keep their values between calls on this instance. retries_version counts
+        ' Static locals keep their values between calls on this instance. retries counts
         ' consecutive failed device calls in both the connect stages and the polling states.
         Static byPollState As Byte = 0
-        Static retries_version As Byte = 0
-        Dim ret_value As String
-        Dim ret_value1 As String
+        Static retries As Byte = 0
+        Dim rgch_Sig2PN As String = ""
+        Dim rgch_Sig2SN As String = ""
 
         'verify connection
         If PulsarConnected = False Then
             ' Each stage below runs only while fewer than 4 failures have built up. One exhausted
             ' stage skips every later stage, and the device is not marked connected.
-            retries_version = 0
+            retries = 0
 
             'Pulsar opened but not yet initialized; try to connect again.
             If Address <> "" Then
@@ -124,11 +124,11 @@ Public Class CPulsar2
 
 
             If Not (lRetVal = E_SUCCESS) Then
-                rgch_FWVersionStr = LSet(rgch_FWVersionStr, 256)
-                PulsarAPI.api_get_error_text(lRetVal, rgch_FWVersionStr, 256)
+                rgch_ErrorText = LSet(rgch_ErrorText, 256)
+                PulsarAPI.api_get_error_text(lRetVal, rgch_ErrorText, 256)
             End If
 
-            While retries_version < 4
+            While retries < 4
                 ' Each buffer is padded to 256 characters before every attempt, and the results
                 ' are trimmed after a success.
                 rgch_Version1 = LSet(rgch_Version1, 256)
@@ -140,9 +140,9 @@ Public Class CPulsar2
                                                                     rgch_SerialNumStr)
 
                 If Not (lRetVal = E_SUCCESS) Then
-                    retries_version += CByte(1)
+                    retries += 1
                 Else
-                    retries_version = 0
+                    retries = 0
                     PulsarFWVersion = CTrim(rgch_Version1)
                     PulsarHWVersion = CTrim(rgch_Version2)
                     PulsarSerialNumber = CTrim(rgch_SerialNumStr)
@@ -150,7 +150,7 @@ Public Class CPulsar2
                 End If
             End While
 
-            While retries_version < 4
+            While retries < 4
                 rgch_Version1 = LSet(rgch_Version1, 256)
                 rgch_Version2 = LSet(rgch_Version2, 256)
                 rgch_SerialNumStr = LSet(rgch_SerialNumStr, 256)
@@ -160,9 +160,9 @@ Public Class CPulsar2
                                                                     rgch_SerialNumStr)
 
                 If Not (lRetVal = E_SUCCESS) Then
-                    retries_version += CByte(1)
+                    retries += 1
                 Else
-                    retries_version = 0
+                    retries = 0
                     PulsarFWVersion = CTrim(rgch_Version1)
                     PulsarHWVersion = CTrim(rgch_Version2)
                     PulsarSerialNumber = CTrim(rgch_SerialNumStr)
@@ -170,16 +170,16 @@ Public Class CPulsar2
                 End If
             End While
 
-            While retries_version < 4
+            While retries < 4
                 lRetVal = PulsarAPI.api_get_user_data(Port, UserData.Rotary, _
                                 UserData.Dip, UserData.Trigger, UserData.Connect, _
                                 UserData.Supply, UserData.Expansion)
 
                 If Not (lRetVal = E_SUCCESS) Then
-                    retries_version += 1
+                    retries += 1
                 Else
-                    retries_version = 0
-                    If (UserData.Supply And 1) = 0 Then
+                    retries = 0
+                    If (UserData.Supply And PulsarAPI.API_SUPPLY_VIN_ON) = 0 Then
                         PulsarSettings.Settings(0).current = 0
                         PulsarSettings.Settings(1).current = 0
                     End If
@@ -194,25 +194,25 @@ Public Class CPulsar2
             'Note: If the HV power supply is not powered, the 'lhead_current'
             'field will be zero.
 
-            While retries_version < 4
+            While retries < 4
                 ' Both channels must be read in the same attempt. A failure on channel 2 counts as
                 ' one failure and starts again from channel 1.
-                lRetVal = PulsarAPI.api_get_channel_config(Port, 1, 2, PulsarSettings.Settings(0))
+                lRetVal = PulsarAPI.api_get_channel_config(Port, 1, PulsarAPI.API_CHAN_CONFIG_ACTIVE, PulsarSettings.Settings(0))
 
-                If lRetVal <> 0 Then
-                    retries_version += CByte(1)
+                If lRetVal <> E_SUCCESS Then
+                    retries += 1
                 Else
-                    lRetVal = PulsarAPI.api_get_channel_config(Port, 2, 2, PulsarSettings.Settings(1))
+                    lRetVal = PulsarAPI.api_get_channel_config(Port, 2, PulsarAPI.API_CHAN_CONFIG_ACTIVE, PulsarSettings.Settings(1))
 
-                    If lRetVal <> 0 Then
-                        retries_version += CByte(1)
+                    If lRetVal <> E_SUCCESS Then
+                        retries += 1
                     Else
-                        retries_version = 0
+                        retries = 0
                         Exit While
                     End If
                 End If
             End While
-            While retries_version < 4
+            While retries < 4
                 PulsarIPAddr = LSet(PulsarIPAddr, 20)
                 PulsarSubnet = LSet(PulsarSubnet, 20)
                 PulsarGateway = LSet(PulsarGateway, 20)
@@ -226,7 +226,7 @@ Public Class CPulsar2
                 Exit While
             End While
 
-            If retries_version < 4 Then
+            If retries < 4 Then
                 PulsarConnected = True
                 ' Queued with BeginInvoke so the poll thread does not wait for the form to handle
                 ' it.
@@ -241,17 +241,17 @@ Public Class CPulsar2
             Select Case byPollState
                 Case 0 'poll user data and config for each channel
                     ' byPollChan is 1-based for the device and 0-based for the Settings array.
-                    lRetVal = PulsarAPI.api_get_channel_config(Port, byPollChan, 1, PulsarSettings.Settings(byPollChan - 1))
+                    lRetVal = PulsarAPI.api_get_channel_config(Port, byPollChan, PulsarAPI.API_CHAN_CONFIG_DEFAULT, PulsarSettings.Settings(byPollChan - 1))
 
-                    If lRetVal <> 0 Then
-                        retries_version += CByte(1)
+                    If lRetVal <> E_SUCCESS Then
+                        retries += 1
                     Else
                         'Go to another entry(retval)
-                        retries_version = 0
-                        byPollChan += CByte(1)
+                        retries = 0
+                        byPollChan += 1
                         If byPollChan > NUM_CHANNELS Then
                             byPollChan = 1
-                            byPollState += CByte(1)
+                            byPollState += 1
                             myParent.BeginInvoke(myParent.CheckSettingsDelegate)
                         End If
 
@@ -259,7 +259,7 @@ Public Class CPulsar2
                         'This will inhibit the extra luminaire status flashing.
                         'Note: If the HV power supply is not powered, the 'lhead_current'
                         'field will be zero.
-                        If (UserData.Supply And 1) = 0 Then
+                        If (UserData.Supply And PulsarAPI.API_SUPPLY_VIN_ON) = 0 Then
                             PulsarSettings.Settings(0).current = 0
                             PulsarSettings.Settings(1).current = 0
                         End If
@@ -271,7 +271,7 @@ Public Class CPulsar2
                     lRetVal = PulsarAPI.api_calc_max_current(Port, byPollChan, 200, calc_current)
                     'different mode than PulsarAPI.E_SUCCESS
                     If Not (lRetVal = E_SUCCESS) Then
-                        retries_version += CByte(1)
+                        retries += 1
                     Else
                         'not connected or open
                         If calc_current = 0 Then
@@ -281,34 +281,30 @@ Public Class CPulsar2
                         End If
 
 
-                        retries_version = 0
+                        retries = 0
                         'Go to next channel(retval)
                         'if the state is ready loop to first channel otherwise maybe poll or send data
-                        byPollChan += CByte(1)
+                        byPollChan += 1
                         If byPollChan > NUM_CHANNELS Then
                             byPollChan = 1
 
-                            byPollState += CByte(1)
+                            byPollState += 1
                         End If
 
                         'Set current to zero as a required action in case of error.
                         'This will inhibit the extra luminaire status flashing.
                         'Note: If the HV power supply is not powered, the 'lhead_current'
                         'field will be zero.
-                        If (UserData.Supply And 1) = 0 Then
+                        If (UserData.Supply And PulsarAPI.API_SUPPLY_VIN_ON) = 0 Then
                             PulsarSettings.Settings(0).current = 0
                             PulsarSettings.Settings(1).current = 0
                         End If
                     End If
                 Case 2 'poll update settings
-                    ret_value = New String("")
-                    ret_value1 = New String("")
+                    rgch_Sig2PN = LSet(rgch_Sig2PN, 256)
+                    rgch_Sig2SN = LSet(rgch_Sig2SN, 256)
 
-
-                    ret_value = LSet(ret_value, 256)
-                    ret_value1 = LSet(ret_value1, 256)
-
-                    lRetVal = PulsarAPI.api_get_light_data(Port, Back_panel, Front_panel, ret_value, ret_value1)
+                    lRetVal = PulsarAPI.api_get_light_data(Port, sig_model, sig1_id, rgch_Sig2PN, rgch_Sig2SN)
                     byPollState = 0
                 Case Else
 
@@ -317,9 +313,9 @@ Public Class CPulsar2
 
         ' After 4 consecutive failures the device is marked disconnected and both light heads are
         ' cleared. The next call goes through the full connect sequence again.
-        If retries_version > 3 Then
+        If retries > 3 Then
 
-            PulsarAPI.api_get_error_text(lRetVal, rgch_FWVersionStr, CShort(rgch_FWVersionStr.Length))
+            PulsarAPI.api_get_error_text(lRetVal, rgch_ErrorText, CShort(rgch_ErrorText.Length))
 
             PulsarConnected = False
             PulsarSettings.Lighthead(0).connected = False
@@ -369,7 +365,7 @@ Public Class CPulsar2
         Dim calc_current, interval_width As Single
         Dim calc_width, retCode As Integer
         Dim maxFreq As Integer
-        Dim fVal As Single
+        Dim interval_current As Single
         SetBusy(True)
         If p_changeCurrent Then
 
@@ -394,21 +390,21 @@ Public Class CPulsar2
             If p_changeCurrent Then
 
                 ' max current changed check max width parameters
-                fVal = settings.current / 2.0F
+                interval_current = settings.current / 2.0F
 
                 settings.current = settings.current / 2.0F
 
                 ' Bisection on current. The step starts at half the current and halves on each
                 ' pass, and the loop stops once the step is 0.005 or less.
-                While fVal > 0.005 And settings.current > 0
+                While interval_current > 0.005 And settings.current > 0
                     retCode = PulsarAPI.api_calc_max_freq(Port, p_chan, settings.width, settings.current, maxFreq)
-                    fVal = fVal / 2.0F
+                    interval_current = interval_current / 2.0F
 
                     ' Pulse width plus off time must be less then period
                     If (settings.offtime + settings.width) < ((1.0R / maxFreq) * 1000000.0R) Then
-                        settings.current = settings.current - fVal
+                        settings.current = settings.current - interval_current
                     Else
-                        settings.current = settings.current + fVal
+                        settings.current = settings.current + interval_current
                     End If
                 End While
 
@@ -453,12 +449,12 @@ Public Class CPulsar2
 
         ' program the new current and width parameter limits
 
-        If retCode = 0 Then
-            retCode = PulsarAPI.api_set_channel_config(Port, p_chan, 1, settings)
+        If retCode = E_SUCCESS Then
+            retCode = PulsarAPI.api_set_channel_config(Port, p_chan, PulsarAPI.API_CHAN_CONFIG_DEFAULT, settings)
         End If
 
-        If retCode = 0 Then
-            retCode = PulsarAPI.api_set_channel_config(Port, p_chan, 2, settings)
+        If retCode = E_SUCCESS Then
+            retCode = PulsarAPI.api_set_channel_config(Port, p_chan, PulsarAPI.API_CHAN_CONFIG_ACTIVE, settings)
         End If
 
         'Display an error message if there was a problem.
@@ -487,7 +483,7 @@ Public Class CPulsar2
     ''' chan is 1-based. Negative current, width and delay are returned as 0.
     ''' </summary>
     Public Sub GetSettings(ByRef p_Settings As PulsarAPI.API_CHAN_CONFIG_STRUCT_T, ByVal chan As Byte)
-        p_Settings = PulsarSettings.Settings(CInt(chan) - 1)
+        p_Settings = PulsarSettings.Settings(chan - 1)
 
         If p_Settings.current < 0 Then
 
@@ -526,7 +522,7 @@ Public Class CPulsar2
         SetBusy(True)
         PulsarAPI.api_reset_default_tcp(Port)
         Dim lRetVal As Short = PulsarAPI.api_set_pulsar_ipaddr(Port, ipAddr, subnetAddr, gatewayAddr)
-        postError(0, CShort(lRetVal))
+        postError(0, lRetVal)
         SetBusy(False)
         Return lRetVal
     End Function
@@ -563,7 +559,7 @@ Public Class CPulsar2
         'Program the 50% of the current using the max current setting.
         settings.current = CSng(Math.Round(calc_current / 2, 2))
 
-        lRetVal = PulsarAPI.api_set_channel_config(Port, p_chan, 2, settings)
+        lRetVal = PulsarAPI.api_set_channel_config(Port, p_chan, PulsarAPI.API_CHAN_CONFIG_ACTIVE, settings)
         SetBusy(False)
 
         'Display an error message if there was a problem.
