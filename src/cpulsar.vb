@@ -36,7 +36,6 @@ Public Class CPulsar
         Catch dllException As DllNotFoundException
             MsgBox("A supporting file is missing. Application will exit. " + Chr(13) + Chr(10) + dllException.ToString, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
             Return 1
-        Finally
         End Try
 
         ' Only channels 0 and 1 are cleared, and every loop in this class covers only those two of
@@ -71,7 +70,7 @@ Public Class CPulsar
         If (PulsarConnected = False) Then
             errors = PulsarAPI.api_init(Port, TKCMDSET_H8_PRODUCT_NAME, "")
 
-            If errors <> 0 Then
+            If errors <> E_SUCCESS Then
                 error_text = LSet(error_text, 256)
                 PulsarAPI.api_get_error_text(errors, error_text, 256)
                 PulsarConnected = False 'not connected
@@ -102,7 +101,6 @@ Public Class CPulsar
                         PulsarSerialNumber = AIPulsarUtil.CTrim(sn)
 
                     End If
-                    Exit Select
                 Case 1
                     errors = PulsarAPI.api_get_user_data(Port, UserData.Rotary, UserData.Dip, UserData.Trigger, UserData.Connect, UserData.Supply, UserData.Expansion)
                     If errors Then
@@ -112,7 +110,7 @@ Public Class CPulsar
                         connect_state = 0
                         ' Bit 0 of Supply chooses the save types used for every later channel
                         ' write and read. It is the same bit IsMainPowerOn tests.
-                        If (UserData.Supply And 1) <> 0 Then
+                        If (UserData.Supply And PulsarAPI.API_SUPPLY_VIN_ON) <> 0 Then
                             ChannelConfigWriteSaveType = 3
                             ChannelConfigReadSaveType = 2
                         Else
@@ -122,7 +120,6 @@ Public Class CPulsar
                         ' The parent shows the fresh status and saves its stored data.
                         Parent.BeginInvoke(Parent.HandleConnectDelegate)
                     End If
-                    Exit Select
             End Select
             ' Counts failed steps in a row, and any success sets it back to 0. From the fourth
             ' failure on, the parent is told on every call until a step succeeds.
@@ -507,7 +504,7 @@ Public Class CPulsar
     ''' </summary>
     Public Function IsMainPowerOn() As Boolean
         Dim tmp As Byte
-        tmp = UserData.Supply And 1
+        tmp = UserData.Supply And PulsarAPI.API_SUPPLY_VIN_ON
         If (tmp <> 0) Then
             IsMainPowerOn = True
         Else
@@ -521,7 +518,7 @@ Public Class CPulsar
     ''' </summary>
     Public Function IsLHConnected() As Boolean
         Dim tmp As Byte
-        tmp = UserData.Connect And 1
+        tmp = UserData.Connect And PulsarAPI.API_CONN_LH_DETECT
         If (tmp <> 0) Then
             IsLHConnected = True
         Else
