@@ -49,8 +49,6 @@ Partial Public Class Config
         ' This needs MdiParent to be a Pulsar320AppMain, so it cannot run before the constructor
         ' sets it.
         CType(Me.MdiParent, Pulsar320AppMain).ChildConnected(EnabledFlag)
-        If EnabledFlag = False Then
-        End If
     End Sub
 
     Public Sub New(ByVal port As Byte, ByVal name As String, ByRef parentApp As Pulsar320AppMain)
@@ -66,7 +64,7 @@ Partial Public Class Config
     End Sub
 
     Sub CheckSettings()
-        Dim bModifiedFlag As Boolean
+        Dim bMatchFlag As Boolean
 
         ' Deferred from ProgramButton_Click so the panels are reloaded from the device before the
         ' comparison below. Otherwise the label compares against stale panel values.
@@ -77,20 +75,20 @@ Partial Public Class Config
 
         Dim dialogSettings(1) As PulsarAPI.API_CHAN_CONFIG_STRUCT_T
         Dim pulsarSettings(1) As PulsarAPI.API_CHAN_CONFIG_STRUCT_T
-        Dim LighheadMask As Short
+        Dim LightheadMask As Short
 
-        bModifiedFlag = True
+        bMatchFlag = True
         ChannelConfig1.GetSettings(dialogSettings(0))
         ChannelConfig2.GetSettings(dialogSettings(1))
         myPulsar.GetSettings(pulsarSettings(0), 1)
         myPulsar.GetSettings(pulsarSettings(1), 2)
 
-        LighheadMask = myPulsar.GetLightheadStatus()
+        LightheadMask = myPulsar.GetLightheadStatus()
 
         For chan As Byte = 1 To NUM_CHANNELS
             ' Bit (chan - 1) of the lighthead mask flags a connected head. Channel 1 tests mask 1
             ' and channel 2 tests mask 2. A clear bit greys out and disables that panel.
-            If (LighheadMask And (1 << (chan - 1))) = 0 Then
+            If (LightheadMask And (1 << (chan - 1))) = 0 Then
                 GetChanConfig(chan).Enabled = False
                 GetChanConfig(chan).BackColor = Drawing.Color.DarkGray
             Else
@@ -105,12 +103,12 @@ Partial Public Class Config
                 ' Only channels with a connected head are compared. A difference on a disconnected
                 ' output never turns the label red.
                 If dialogSettings(chan - 1) <> pulsarSettings(chan - 1) Then
-                    bModifiedFlag = False
+                    bMatchFlag = False
                 End If
             End If
         Next
 
-        If bModifiedFlag = False Then
+        If bMatchFlag = False Then
             ProgramLabel.BackColor = Drawing.Color.Red
         Else
             ProgramLabel.BackColor = Drawing.Color.FromKnownColor(Drawing.KnownColor.Control)
@@ -169,7 +167,6 @@ Partial Public Class Config
                 dialogSettings(dstIndex).Delay = dialogSettings(sourceIndex).Delay
                 dialogSettings(dstIndex).offtime = dialogSettings(sourceIndex).offtime
                 dialogSettings(dstIndex).repeat_cnt = dialogSettings(sourceIndex).repeat_cnt
-                dialogSettings(dstIndex).Delay = dialogSettings(sourceIndex).Delay
                 dialogScale(dstIndex).pw = dialogScale(sourceIndex).pw
                 dialogScale(dstIndex).delay = dialogScale(sourceIndex).delay
             End If
@@ -265,9 +262,6 @@ Partial Public Class Config
     ''' The error is shown on the panel of p_chan. Any value other than 2 lands on output 1.
     ''' </summary>
     Private Sub handleError(ByVal p_chan As Byte, ByVal p_ecode As Short, ByVal p_errName As String, ByVal p_errDesc As String) Handles myPulsar.evError
-        Dim msg As String = "Error" & vbCrLf & p_ecode
-
-        msg = "Error" & vbCrLf & p_ecode & " - " & p_errName & p_errDesc
         GetChanConfig(p_chan).LightheadData.Text = "Error" & Environment.NewLine & p_ecode & "-" & p_errName & Environment.NewLine & p_errDesc
     End Sub
 
