@@ -59,8 +59,8 @@ Public Class Connection
                 stream = New IO.FileStream(savefile, _
                     IO.FileMode.Open, IO.FileAccess.Read)
                 Dim readList As ArrayList = CType(formatter.Deserialize(stream), ArrayList)
-                For Each Connect As String In readList
-                    ConnectName.Items.Add(Connect)
+                For Each theconnect As String In readList
+                    ConnectName.Items.Add(theconnect)
                 Next
 
             Catch

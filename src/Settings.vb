@@ -10,8 +10,8 @@ Public Class Settings
         pulsar = p_Pulsar
     End Sub
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim slewChans(1), minPeriod As Byte
-        Dim dutyTrig(1), temp As Byte
+        Dim slewChans(1), disableProt As Byte
+        Dim diffTrig(1), limit48v As Byte
 
         ' Index 0 to 3 follows the item order Low to High. With no selection (text typed in a box)
         ' SelectedIndex is -1, which is no slew rate, so nothing is written.
@@ -19,15 +19,15 @@ Public Class Settings
             MsgBox("Select a slew rate for each channel.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        slewChans(0) = CType(SlewChan1.SelectedIndex(), Byte)
-        slewChans(1) = CType(SlewChan2.SelectedIndex(), Byte)
+        slewChans(0) = SlewChan1.SelectedIndex()
+        slewChans(1) = SlewChan2.SelectedIndex()
 
         ' A checked box converts to Byte as 255, and an unchecked one as 0.
-        dutyTrig(0) = DiffTrig1Check.Checked
-        dutyTrig(1) = DiffTrig2Check.Checked
+        diffTrig(0) = DiffTrig1Check.Checked
+        diffTrig(1) = DiffTrig2Check.Checked
 
-        temp = Limit48VCheck.Checked
-        pulsar.SetSettings(slewChans, dutyTrig, temp, minPeriod)
+        limit48v = Limit48VCheck.Checked
+        pulsar.SetSettings(slewChans, diffTrig, limit48v, disableProt)
         MsgBox("Any changes require the controller power to be toggled OFF-ON to apply.")
     End Sub
 
@@ -44,19 +44,19 @@ Public Class Settings
     End Sub
 
     Private Sub Settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim slewChans(1), dutyTrig(1), temp, minPeriod As Byte
+        Dim slewChans(1), diffTrig(1), limit48v, disableProt As Byte
         Dim err As Short
 
-        pulsar.GetSettings(slewChans, dutyTrig, temp, minPeriod)
+        pulsar.GetSettings(slewChans, diffTrig, limit48v, disableProt)
 
         If (err = 0) Then
             ' A stored value above 3 makes SelectedIndex throw ArgumentOutOfRangeException.
             SlewChan1.SelectedIndex() = slewChans(0)
             SlewChan2.SelectedIndex() = slewChans(1)
             ' Any nonzero byte converts to True.
-            DiffTrig1Check.Checked = dutyTrig(0)
-            DiffTrig2Check.Checked = dutyTrig(1)
-            Limit48VCheck.Checked = temp
+            DiffTrig1Check.Checked = diffTrig(0)
+            DiffTrig2Check.Checked = diffTrig(1)
+            Limit48VCheck.Checked = limit48v
         End If
 
     End Sub
