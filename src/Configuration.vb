@@ -249,13 +249,12 @@ Public Class Configuration
     End Sub
 
     ''' <summary>
-    ''' NO_CHANNELS is 255, so this is full red. Lighting it also replaces the status text with the
-    ''' reminder.
+    ''' Lighting it turns it full red and replaces the status text with the reminder.
     ''' </summary>
     Private Sub LightUpProgramButton(ByVal lit_up As Boolean)
 
         If lit_up Then
-            Label_PROGRAM_BG.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(NO_CHANNELS, 0, 0))
+            Label_PROGRAM_BG.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
             Me.Label_ERROR_STATUS.Text = "Press Program for new settings to take effect."
         Else
             Label_PROGRAM_BG.BackColor = NormalColor
@@ -381,7 +380,7 @@ Public Class Configuration
         Dim N As Short
 
         ' Read slider setting (in cA) and convert to Amps
-        N = CShort(CurrentSliders(control_index).Value)
+        N = CurrentSliders(control_index).Value
         ' Example: slider 250 stages 2.5 A.
         Current = N / 100
         UpdateCurrent(Current, control_index, channel_index, apply)
@@ -512,7 +511,6 @@ Public Class Configuration
         PWSliders(control_index).Value = TempValue
 
         PWTextBoxes(control_index).Text = Format(value, "###0")
-        Exit Sub
     End Sub
 #End Region
 
@@ -571,14 +569,12 @@ Public Class Configuration
         'Updates delay from Delay text box in us.   Normally call checks
         'if apply changes directly to hardware or just on-screen.
         Dim Del As Int16
-        Dim N As Int16
 
         ' Int16 holds -32768 to 32767, so text beyond that range is cut to it.
         Del = Math.Max(Math.Min(Val(DelayTextBoxes(control_index).Text), Int16.MaxValue), Int16.MinValue)
 
-        N = Del
-        SafeSetTrackbar(DelaySliders(control_index), N)
-        UpdateDelay(N, control_index, channel_index, apply)
+        SafeSetTrackbar(DelaySliders(control_index), Del)
+        UpdateDelay(Del, control_index, channel_index, apply)
     End Sub
 
     ' SetDelayFromSlider
@@ -614,7 +610,6 @@ Public Class Configuration
 
         SafeSetTrackbar(DelaySliders(control_index), value)
         DelayTextBoxes(control_index).Text = Format(value, "###0")
-        Exit Sub
     End Sub
 
     '
@@ -1180,7 +1175,6 @@ Public Class Configuration
         For j = 8 To 15
             stored_data(j) = 0
         Next
-        Exit Sub
 
     End Sub
 
@@ -1383,7 +1377,6 @@ Public Class Configuration
 
     Private Sub Form1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
         MsgBox("Count:" & Str(PollCount) & "  Stat:" & Str(PollStatus))
-        Exit Sub
 
     End Sub
 
