@@ -373,7 +373,7 @@ Public Class CPulsar2
             retCode = PulsarAPI.api_calc_max_current(Port, p_chan, settings.width, calc_current)
 
             ' make sure output and current setting is in bounds
-            settings.current = CSng(Math.Min(Math.Round(CDec(calc_current) - 0.005D, 2, MidpointRounding.AwayFromZero), settings.current))
+            settings.current = CSng(Math.Min(Math.Max(0D, Math.Round(CDec(calc_current) - 0.005D, 2, MidpointRounding.AwayFromZero)), settings.current))
         Else
 
             retCode = PulsarAPI.api_calc_max_width(Port, p_chan, settings.current, calc_width)

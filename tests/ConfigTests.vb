@@ -167,6 +167,9 @@ Public Class ConfigTests
             Assert.True(WaitFor(Function() Not config.ChannelConfig2.Enabled))
             Assert.Equal(Drawing.Color.DarkGray, config.ChannelConfig2.BackColor)
             Assert.True(config.ChannelConfig1.Enabled)
+            config.AdjustCurrent.Checked = True
+            config.ProgramButton.PerformClick()
+            Assert.DoesNotContain("E_PARAM", config.ChannelConfig2.LightheadData.Text)
             Environment.SetEnvironmentVariable("PULSAR_STUB_HEADS", Nothing)
             Assert.True(WaitFor(Function() config.ChannelConfig2.Enabled))
         Finally
